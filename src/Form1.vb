@@ -152,8 +152,8 @@ Public Class Form1
         ' Each byte is padded to two hex digits, e.g. 4 becomes "04".
         lstA("CardType=" & IIf(Hex(T_UData(0)).Length = 2, Hex(T_UData(0)), "0" & Hex(T_UData(0))) & IIf(Hex(T_UData(1)).Length = 2, Hex(T_UData(1)), "0" & Hex(T_UData(1))))
         lstA("ulen=" & T_ULen.ToString)
-        ' Only the first four UID bytes are shown, unpadded, so 5 prints as "5".
-        lstA("Card_uid=" & Hex(Card_uid(0)) & Hex(Card_uid(1)) & Hex(Card_uid(2)) & Hex(Card_uid(3)))
+        ' Only the first four UID bytes are shown, each padded to two hex digits, so 5 prints as "05".
+        lstA("Card_uid=" & Mid(getX(Card_uid), 1, 8))
         lstA("rlen=" & T_RLen.ToString)
         Dim x As Integer
         Dim str As String = ""
