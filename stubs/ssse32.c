@@ -84,18 +84,16 @@ int ICC_Reader_Application(int handle, unsigned char slot, int length, unsigned 
     if (!powered) return ERR_NO_CARD;
     if (!*powered) return ERR_NOT_POWERED;
     int n = 0;
+    unsigned char sw1 = 0x6D; /* instruction not supported */
     if (length < 4) {
-        response[n++] = 0x67;
-        response[n++] = 0x00;
+        sw1 = 0x67; /* wrong length */
     } else if (command[1] == 0x84) {
         int le = length > 4 ? command[4] : 0;
         while (n < le) response[n++] = (unsigned char)rand();
-        response[n++] = 0x90;
-        response[n++] = 0x00;
-    } else {
-        response[n++] = 0x6D;
-        response[n++] = 0x00;
+        sw1 = 0x90;
     }
+    response[n++] = sw1;
+    response[n++] = 0x00;
     return n;
 }
 
