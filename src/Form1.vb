@@ -65,8 +65,11 @@ Public Class Form1
         Dim T_RLen As Integer
         Dim Ts, Temp As String
         Ts = TextBox1.Text
-        ' "/" divides as Double and CInt rounds half to even, so 5 hex digits give 2 bytes but 7
-        ' give 4, the last parsed from one digit.
+        ' An odd number of hex digits makes no whole command, so it is not sent.
+        If Ts.Length Mod 2 <> 0 Then
+            lstA("error: odd number of hex digits")
+            Exit Sub
+        End If
         T_SLen = CInt(Ts.Length / 2)
 
         For i = 0 To T_SLen - 1

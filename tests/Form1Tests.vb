@@ -71,6 +71,11 @@ Public Class Form1Tests
             Dim answer = form.Controls("TextBox2").Text
             Assert.Matches("^[0-9A-F]{16}9000$", answer)
             Assert.Equal({"ICC_Reader_Application return 10", answer}, Log(form).Skip(6))
+
+            form.Controls("TextBox1").Text = "0084000"
+            Click(form, "Button3")
+            Assert.Equal("", form.Controls("TextBox2").Text)
+            Assert.Equal("error: odd number of hex digits", Log(form).Last())
         End Using
     End Sub
 
