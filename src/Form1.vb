@@ -40,7 +40,6 @@ Public Class Form1
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         ' Per the tooltip: contactless 0 or 49, main slot 1, SAM slots 17-20.
         ICC_Slot_No = TextBox3.Text
-        Dim T_RLen(1024) As Byte
         Dim T_RData(1024) As Byte
         ST = ICC_Reader_PowerOn(ReaderHandle, ICC_Slot_No, T_RData(0))
         lstA("ICC_Slot_No= " & ICC_Slot_No.ToString)
@@ -62,8 +61,7 @@ Public Class Form1
         Dim T_SData(1024) As Byte
         Dim T_SLen As Integer
         Dim T_RData(1024) As Byte
-        Dim T_RLen As Integer
-        Dim Ts, Temp As String
+        Dim Ts As String
         Ts = TextBox1.Text
         ' An odd number of hex digits makes no whole command, so it is not sent.
         If Ts.Length Mod 2 <> 0 Then
@@ -119,8 +117,6 @@ Public Class Form1
 
         ICC_Slot_No = TextBox3.Text
 
-        Dim Snr(1024) As Byte
-        Dim Result(1024) As Byte
         ST = ICC_Reader_GetStatus(ReaderHandle, ICC_Slot_No)
         lstA("ICC_Slot_No= " & ICC_Slot_No.ToString)
         lstA("ICC_Reader_GetStatus return " & ST.ToString)
